@@ -105,7 +105,7 @@ Public Class Tools
         ' Splits the decimal hour: 14.75 gives hour 14, minute 45, second 0.
         min = (julTime - Int(julTime)) * 60
         sec = (min - Int(min)) * 60
-        Dim x As New Native.Tools
+        Dim x As New Tools
         Dim mypd1 = x.MyPd(iyear, imon, iday, Int(julTime), Int(min), Int(sec))
 
         Dim arrvar(3) As Object

@@ -111,8 +111,8 @@ Public Class draw
         Dim mysolidbrush As New SolidBrush(Color.Blue)
 
         gr.FillRectangle(Mbrush, 1, 1, w3, h3)
-        gr.FillRectangle(Kbrush, 1, h2, w3, h3)
-        gr.FillRectangle(Abrush, 1, h3, w3, h3)
+        gr.FillRectangle(Abrush, 1, h2, w3, h3)
+        gr.FillRectangle(Kbrush, 1, h3, w3, h3)
         gr.FillRectangle(Dbrush, w3, 1, w1 - w2, h3)
         gr.FillRectangle(Abrush, w2, 1, w3, h3)
         gr.FillRectangle(Kbrush, w1, 1, w3, h3)

@@ -90,9 +90,7 @@ Public Class native
         End If
         Dim nodes As String = setting("nodes")
         Dim house As String = setting("house")
-        ' This local String hides the Integer property of the same name, and that property is not
-        ' set here.
-        Dim ayanamsa_type As String = setting("ayanamsa_type")
+        ayanamsa_type = setting("ayanamsa_type")
         Dim mode As String = setting("mode")
         name = setting("name")
         ' These late-bound conversions throw if a key is absent or its text is not numeric.
@@ -147,6 +145,8 @@ Public Class native
         Else
             c.set_chart(year, month, day, mainhour, TashtarPath)
         End If
+        ' set_ayanamsha comes first, so sidereal cusps and Ascendant use its ayanamsa.
+        ayanamsa = c.set_ayanamsha(ayanamsa_type, mode)
         ' set_cusp must run before get_cusp. Only slots 1 to 12 of cusparray are filled.
         c.set_cusp(house, mode)
         For x = 1 To 12
@@ -154,7 +154,6 @@ Public Class native
         Next
         ' set_ascmc must run before get_ascmc(0) is read for the Ascendant.
         c.set_ascmc(house, mode)
-        ayanamsa = c.set_ayanamsha(ayanamsa_type, mode)
         JDN = c.jul_day()
         If year < 1 Then
             year = year - 1
