@@ -292,6 +292,7 @@ Public Class native
     ''' </summary>
     Private Sub setColorSetting()
         Dim cv As New cls_ivariables
+        cv.TashtarPath = TashtarPath
         Dim statement As String
         statement = setting("colors")
         Dim [set] = cv.getTemplate(statement)
