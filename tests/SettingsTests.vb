@@ -23,6 +23,18 @@ Public Class SettingsTests
         Return New cls_ivariables With {.TashtarPath = folder}
     End Function
 
+    ''' <summary>
+    ''' A dboperation on the copy, holding sql and its parameters given as name, value, name, value.
+    ''' </summary>
+    Private Function Db(ByVal sql As String, ByVal ParamArray parameters As String()) As dboperation
+        Dim operation As New dboperation(folder)
+        operation.objcmd.CommandText = sql
+        For i = 0 To parameters.Length - 1 Step 2
+            operation.objcmd.Parameters.AddWithValue(parameters(i), parameters(i + 1))
+        Next
+        Return operation
+    End Function
+
     <Fact>
     Public Sub SettingIsAddedReadUpdatedAndDeleted()
         Dim cv = Variables()
@@ -34,10 +46,8 @@ Public Class SettingsTests
         Assert.Empty(cv.getVariable("size", ""))
 
         cv.AddVariable("size", "14", "test")
-        Dim db As New dboperation(folder)
-        db.objcmd.CommandText = "SELECT Id FROM setting WHERE variable=@variable"
-        db.objcmd.Parameters.AddWithValue("@variable", "size")
-        Assert.Equal("True", cv.deleteVariablebyId(db.ExecuteQuery()))
+        Dim id = Db("SELECT Id FROM setting WHERE variable=@variable", "@variable", "size").ExecuteQuery()
+        Assert.Equal("True", cv.deleteVariablebyId(id))
         Assert.Empty(cv.getVariable("size", ""))
     End Sub
 
@@ -58,17 +68,10 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub QueriesFillDataSetsAndChangeRows()
-        Dim db As New dboperation(folder)
-        db.objcmd.CommandText = "UPDATE setting SET variableValue=@value WHERE variable=@variable"
-        db.objcmd.Parameters.AddWithValue("@value", "K")
-        db.objcmd.Parameters.AddWithValue("@variable", "house")
-        db.ExecuteNoneQuery()
-
-        db = New dboperation(folder)
-        db.objcmd.CommandText = "SELECT variable, variableValue FROM setting WHERE variableValue=@value"
-        db.objcmd.Parameters.AddWithValue("@value", "K")
-        Assert.Equal("house", db.ExecuteQuery())
-        Dim table = db.filldata().Tables(0)
+        Db("UPDATE setting SET variableValue=@value WHERE variable=@variable", "@value", "K", "@variable", "house").ExecuteNoneQuery()
+        Dim query = Db("SELECT variable, variableValue FROM setting WHERE variableValue=@value", "@value", "K")
+        Assert.Equal("house", query.ExecuteQuery())
+        Dim table = query.filldata().Tables(0)
         Assert.Equal(1, table.Rows.Count)
         Assert.Equal("K", table.Rows(0)("variableValue"))
     End Sub
@@ -87,11 +90,7 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub PrintInColourTakesTheTemplateOfTheNamedDatabase()
-        Dim db As New dboperation(folder)
-        db.objcmd.CommandText = "UPDATE template SET variableValue=@value WHERE variable=@variable"
-        db.objcmd.Parameters.AddWithValue("@value", "7")
-        db.objcmd.Parameters.AddWithValue("@variable", "L1R")
-        db.ExecuteNoneQuery()
+        Db("UPDATE template SET variableValue=@value WHERE variable=@variable", "@value", "7", "@variable", "L1R").ExecuteNoneQuery()
         Dim chart As New Native.native With {.TashtarPath = folder, .setting = Variables().getVariable("", "")}
         For Each pair In {"Year=2000", "Month=1", "Day=1", "Hour=12", "Minute=0", "Second=0", "name=test"}
             chart.setting.Add(pair.Split("="c)(0), pair.Split("="c)(1))
@@ -102,9 +101,7 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub MissingTableOrDatabaseIsAnError()
-        Dim db As New dboperation(folder)
-        db.objcmd.CommandText = "DROP TABLE setting"
-        db.ExecuteNoneQuery()
+        Db("DROP TABLE setting").ExecuteNoneQuery()
         Dim cv = Variables()
         Assert.Equal("-1", cv.AddVariable("size", "10", "test"))
         Assert.NotEmpty(cv.m_Error)
