@@ -13,11 +13,11 @@ Public Class Tools
         Dim xx As Object, h As Object, m, s, d
         ' Only the whole degrees carry the sign; minutes come from the fraction of the absolute
         ' value, so -12.5 gives "-12:30".
-        xx = Math.Abs(X) - Int(Math.Abs(X))
-        m = Int(xx * 60)
-        s = xx * 3600 - m * 60
+        ' Whole minutes, cut off; the rounding only clears floating-point error, so 10.1 gives "10:06".
+        xx = Int(Math.Round(Math.Abs(X) * 60, 6))
+        m = xx Mod 60
         Dim tmpdeg As String
-        tmpdeg = Format(Math.Sign(X) * Int(Math.Abs(X))) & ":" & Format(m, "00")
+        tmpdeg = Format(Math.Sign(X) * Int(xx / 60)) & ":" & Format(m, "00")
 
 
         Return tmpdeg
@@ -25,13 +25,14 @@ Public Class Tools
 
     Function ToHour(ByVal X As [Double]) As String
         Dim xx As Object, h As Object, m, s, d
-        xx = Math.Abs(X) - Int(Math.Abs(X))
-        m = Int(xx * 60)
-        s = xx * 3600 - m * 60
+        ' Whole seconds, rounded, so a rounding carries: 1.99999 gives "2:00:00".
+        xx = Math.Round(Math.Abs(X) * 3600, MidpointRounding.AwayFromZero)
+        m = Int(xx / 60) Mod 60
+        s = xx Mod 60
 
         Dim tmpHour As String
         ' 1.5 gives "1:30:00".
-        tmpHour = Format(Math.Sign(X) * Int(Math.Abs(X))) & ":" & Format(m, "00") & ":" & Format(s, "00")
+        tmpHour = Format(Math.Sign(X) * Int(xx / 3600)) & ":" & Format(m, "00") & ":" & Format(s, "00")
 
         Return tmpHour
     End Function
@@ -55,13 +56,12 @@ Public Class Tools
     End Function
     Function Outdeg3(ByVal X As [Double]) As String
         Dim xx As Object, h As Object, m, s, d
-        xx = Math.Abs(X) - Int(Math.Abs(X))
-        m = Int(xx * 60)
-        s = xx * 3600 - m * 60
         ' Seconds are cut off, not rounded or zero padded: 10.5125 gives 10°30'45''.
-        s = Int(s)
+        xx = Int(Math.Round(Math.Abs(X) * 3600, 6))
+        m = Int(xx / 60) Mod 60
+        s = xx Mod 60
         Dim tmpdeg As String
-        tmpdeg = Format(Math.Sign(X) * Int(Math.Abs(X))) & "°" & Format(m, "00") & "'" & s.ToString & "''"
+        tmpdeg = Format(Math.Sign(X) * Int(xx / 3600)) & "°" & Format(m, "00") & "'" & s.ToString & "''"
 
         Return tmpdeg
     End Function

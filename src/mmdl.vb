@@ -52,8 +52,8 @@ Public Class Mmdl
         Dim TempPath As String
         If TashtarPath <> "" Then
             TempPath = TashtarPath
-        ElseIf Directory.Exists(Assembly.GetExecutingAssembly.Location.Substring(0, Assembly.GetExecutingAssembly.Location.ToLower.IndexOf("native") - 1)) Then
-            TempPath = Assembly.GetExecutingAssembly.Location.Substring(0, Assembly.GetExecutingAssembly.Location.ToLower.IndexOf("native") - 1)
+        ElseIf Directory.Exists(Assembly.GetExecutingAssembly.Location.Substring(0, Assembly.GetExecutingAssembly.Location.ToLower.LastIndexOf("native") - 1)) Then
+            TempPath = Assembly.GetExecutingAssembly.Location.Substring(0, Assembly.GetExecutingAssembly.Location.ToLower.LastIndexOf("native") - 1)
         End If
 
         If File.Exists(TempPath & "\Database\settings.mdb") Then

@@ -7,7 +7,14 @@ Public Class ToolsTests
         Dim t As New Tools
         Assert.Equal("-12:30", t.Todeg2(-12.5))
         Assert.Equal("1:30:00", t.ToHour(1.5))
-        Assert.Equal("10°30'45''", t.Outdeg3(10.5126))
+        Assert.Equal("10°30'45''", t.Outdeg3(10.5125))
+        Assert.Equal({"10:06", "10:06:00", "10°06'0''"}, {t.Todeg2(10.1), t.ToHour(10.1), t.Outdeg3(10.1)})
+    End Sub
+
+    <Fact>
+    Public Sub RoundsHourSecondsButCutsMinutesAndArcSeconds()
+        Dim t As New Tools
+        Assert.Equal({"1:59", "2:00:00", "1°59'59''"}, {t.Todeg2(1.99999), t.ToHour(1.99999), t.Outdeg3(1.99999)})
     End Sub
 
     <Fact>
