@@ -59,13 +59,13 @@ Public Class dboperation
     Public Function ExecuteQuery() As String
         Try
             If connection.State = ConnectionState.Closed Then connection.Open()
-            Dim dr As OleDb.OleDbDataReader
-            dr = objcmd.ExecuteReader()
-            If dr.Read Then
-                Return dr.Item(0).ToString
-            Else
-                Return "-1"
-            End If
+            Using dr As OleDb.OleDbDataReader = objcmd.ExecuteReader()
+                If dr.Read Then
+                    Return dr.Item(0).ToString
+                Else
+                    Return "-1"
+                End If
+            End Using
 
 
         Catch ex As Exception

@@ -191,6 +191,8 @@ Public Class draw
         gr.DrawString("Cp", f, Brushes.Black, 0, h1, formatL)
         gr.DrawString("Aq", f, Brushes.Black, 0, h2, formatL)
         gr.DrawString("Pi", f, Brushes.Black, 0, h3, formatL)
+        f8.Dispose() : fb.Dispose() : f.Dispose() : format.Dispose() : formatL.Dispose()
+        Dbrush.Dispose() : Mbrush.Dispose() : Kbrush.Dispose() : Abrush.Dispose() : mysolidbrush.Dispose()
     End Sub
     ''' <summary>
     ''' Planet names first, the sign on the line below.
@@ -336,9 +338,9 @@ Public Class draw
         gr.DrawString(drawNorthChart(ChartSummeryList.Item(8 - 1)), f8, Brushes.Black, h1, h * 3 / 4, format)
 
         gr.DrawString(drawNorthChart(ChartSummeryList.Item(9 - 1)), f8, Brushes.Black, w - h1 / 2, h - w1 / 5, format)
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(10 - 1)), f8, Brushes.Black, w - w1 / 42, h * 3 / 4, formatR)
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(10 - 1)), f8, Brushes.Black, w - h1 / 42, h * 3 / 4, formatR)
         gr.DrawString(drawNorthChart(ChartSummeryList.Item(11 - 1)), f8, Brushes.Black, w * 3 / 4, w1, format)
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(12 - 1)), f8, Brushes.Black, w - w1 / 42, h / 4, formatR)
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(12 - 1)), f8, Brushes.Black, w - h1 / 42, h / 4, formatR)
         gr.DrawString(drawNorthChart(ChartSummeryList.Item(13 - 1)), f8, Brushes.Black, w - h1 / 2, w1 / 5, format)
 
         ' The ascendant and sign labels are offset 11 px from their anchor points.
@@ -359,6 +361,8 @@ Public Class draw
         gr.DrawString(t.setsign(ascen + 9).ToString, fb, Brushes.Black, h1 + shiftL, w1, format)
         gr.DrawString(t.setsign(ascen + 10).ToString, fb, Brushes.Black, w - h1 / 2 + shiftL, w1 / 2, format)
         gr.DrawString(t.setsign(ascen + 11).ToString, fb, Brushes.Black, w - h1 / 2, w1 / 2 - shiftL, format)
+        f8.Dispose() : fb.Dispose() : format.Dispose() : formatR.Dispose() : formatL.Dispose()
+        Dbrush.Dispose() : Mbrush.Dispose() : Kbrush.Dispose() : Abrush.Dispose() : mysolidbrush.Dispose()
     End Sub
     ''' <summary>
     ''' One entry per list position, as read by both chart methods.

@@ -52,7 +52,7 @@ Public Class Mmdl
         Dim TempPath As String
         If TashtarPath <> "" Then
             TempPath = TashtarPath
-        ElseIf Directory.Exists(Assembly.GetExecutingAssembly.Location.Substring(0, Assembly.GetExecutingAssembly.Location.ToLower.LastIndexOf("native") - 1)) Then
+        ElseIf Assembly.GetExecutingAssembly.Location.ToLower.LastIndexOf("native") > 0 AndAlso Directory.Exists(Assembly.GetExecutingAssembly.Location.Substring(0, Assembly.GetExecutingAssembly.Location.ToLower.LastIndexOf("native") - 1)) Then
             TempPath = Assembly.GetExecutingAssembly.Location.Substring(0, Assembly.GetExecutingAssembly.Location.ToLower.LastIndexOf("native") - 1)
         End If
 

@@ -102,9 +102,9 @@ Public Class names
 
     Sub SetEnglish()
         Planets = New Object() {"As", "Su", "Mo", "Ma", "Me", "Ju", "Ve", "Sa", "Ra", "Ke", "Ur", "Ne", "Pl"}
-        Ayanamsa = New Object() {"Fagan-Bradly", "Lahiri", "Deluce", "Raman", "Usha-Shashi", "Krishnamurti", "Djwhal Khul", "Yukteshwar", "Bhasin", "Babylon1", "Babylon2", "Babylon3", "Babylon4", "Babylon5", "Aldebaran 15 Tau", "Hyparcus", "Sassanian", "Galaxy Center 5 Sag", "J2000", "J1900", "B1950"}
+        Ayanamsa = New Object() {"Fagan-Bradly", "Lahiri", "Deluce", "Raman", "Usha-Shashi", "Krishnamurti", "Djwhal Khul", "Yukteshwar", "Bhasin", "Babylon1", "Babylon2", "Babylon3", "Babylon4", "Babylon5", "Aldebaran 15 Tau", "Hyparcus", "Sassanian", "Galaxy Center 0 Sag", "J2000", "J1900", "B1950"}
         Signs = New Object() {"Pis", "Ari", "Tau", "Gem", "Can", "Leo", "Vir", "Li", "Sco", "Sag", "Cap", "Aqu", "Pis"}
-        Houses = New Object() {"Placidus", "Koch", "Porphyrius", "Regiomontanus", "Campanus", "Equal", "Vedic", "Axial Rotation", "Alchabitus", "Morinus", "Shripati"}
+        Houses = New Object() {"Placidus", "Koch", "Porphyrius", "Regiomontanus", "Campanus", "Equal", "Vedic", "Horizon", "Axial Rotation", "Alchabitus", "Morinus", "Shripati"}
 
         Nakshatras(0) = "Ashwini"
         Nakshatras(1) = "Bharani"

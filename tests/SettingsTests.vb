@@ -113,4 +113,11 @@ Public Class SettingsTests
         Assert.ThrowsAny(Of Exception)(Function() missing.getTemplate("default"))
         Assert.False(File.Exists(Path.Combine(folder, "none", "Database", "settings.mdb")))
     End Sub
+
+    <Fact>
+    Public Sub ConnectionStringStillComesWhenTheLibraryHasNoPath()
+        Dim copy = Reflection.Assembly.Load(File.ReadAllBytes(GetType(Mmdl).Assembly.Location))
+        Dim connstr = copy.GetType("Native.Mmdl").GetMethod("Connstr").Invoke(Nothing, Nothing)
+        Assert.Contains("Data Source=\Database\settings.mdb;", connstr)
+    End Sub
 End Class

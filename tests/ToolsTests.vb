@@ -57,5 +57,6 @@ Public Class ToolsTests
         n.setchart(chart)
         Assert.Equal({"As", "Ke"}, {chart.Ascendant.Name, chart.ketu.Name})
         Assert.Equal("Pis", n.Signs(12))
+        Assert.Equal("Shripati", n.Houses(11))
     End Sub
 End Class

@@ -101,6 +101,7 @@ Namespace OleDb
     End Class
 
     Public Class OleDbDataReader
+        Implements IDisposable
         Private ReadOnly reader As SqliteDataReader
 
         Friend Sub New(ByVal reader As SqliteDataReader)
@@ -122,6 +123,10 @@ Namespace OleDb
                 Return reader(i)
             End Get
         End Property
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            reader.Close()
+        End Sub
     End Class
 
     Public Class OleDbDataAdapter
