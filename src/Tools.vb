@@ -10,7 +10,7 @@ Public Class Tools
 #End Region
 
     Function Todeg2(ByVal X As [Double]) As String
-        Dim xx As Object, h As Object, m, s, d
+        Dim xx As Object, m
         ' Only the whole degrees carry the sign; minutes come from the fraction of the absolute
         ' value, so -12.5 gives "-12:30".
         ' Whole minutes, cut off; the rounding only clears floating-point error, so 10.1 gives "10:06".
@@ -24,7 +24,7 @@ Public Class Tools
     End Function
 
     Function ToHour(ByVal X As [Double]) As String
-        Dim xx As Object, h As Object, m, s, d
+        Dim xx As Object, m, s
         ' Whole seconds, rounded, so a rounding carries: 1.99999 gives "2:00:00".
         xx = Math.Round(Math.Abs(X) * 3600, MidpointRounding.AwayFromZero)
         m = Int(xx / 60) Mod 60
@@ -55,7 +55,7 @@ Public Class Tools
 
     End Function
     Function Outdeg3(ByVal X As [Double]) As String
-        Dim xx As Object, h As Object, m, s, d
+        Dim xx As Object, m, s
         ' Seconds are cut off, not rounded or zero padded: 10.5125 gives 10°30'45''.
         xx = Int(Math.Round(Math.Abs(X) * 3600, 6))
         m = Int(xx / 60) Mod 60
@@ -76,7 +76,7 @@ Public Class Tools
         Dim gregflg As Integer
         Dim julTime As Double
         ' A flag of 1 selects the Gregorian calendar.
-        gregflg = CInt(1)
+        gregflg = 1
         Dim iday As Double
         Dim imon As Double
         Dim iyear As Double
@@ -93,7 +93,7 @@ Public Class Tools
 
         Dim gregflg As Integer
         Dim julTime As Double
-        gregflg = CInt(1)
+        gregflg = 1
         Dim iday As Double
         Dim imon As Double
         Dim iyear As Double
@@ -105,8 +105,7 @@ Public Class Tools
         ' Splits the decimal hour: 14.75 gives hour 14, minute 45, second 0.
         min = (julTime - Int(julTime)) * 60
         sec = (min - Int(min)) * 60
-        Dim x As New Tools
-        Dim mypd1 = x.MyPd(iyear, imon, iday, Int(julTime), Int(min), Int(sec))
+        Dim mypd1 = MyPd(iyear, imon, iday, Int(julTime), Int(min), Int(sec))
 
         Dim arrvar(3) As Object
         arrvar(0) = mypd1.year
