@@ -1,14 +1,11 @@
 Option Explicit On
-Imports System.Data.OleDb
 Imports System.Drawing
 Public Class native
     Public setting As Generic.Dictionary(Of String, String)
     Public Colorsetting As New Colorsetting
     Public Colorarray(100)
     Dim planetlistarry_all As New ArrayList
-    Dim housedata(11, 7)
     Dim cusparray(13)
-    Dim pmoonphase
     Public moon As New Planet
     Public mercury As New Planet
     Public mars As New Planet
@@ -39,7 +36,6 @@ Public Class native
         End Set
     End Property
 
-    Private names As New names
     Property ceres As New Planet
     Property lilith As New Planet
     Property vesta As New Planet
@@ -111,7 +107,6 @@ Public Class native
         place = setting("place")
         dsth = setting("dsth")
         dstm = setting("dstm")
-        house = setting("house")
 
         housesystem = house
         Dim fhour
@@ -158,7 +153,6 @@ Public Class native
         If year < 1 Then
             year = year - 1
         End If
-        Dim ch1 = mainhour
 
         ' Each ID is the body number passed to set_planet and set_planet_EQ.
         Sun.ID = 0
@@ -202,8 +196,6 @@ Public Class native
             rahu.ID = 11
         End If
 
-        Dim Iplanet As New Planet
-
         planetlistarry_all.Add(Sun)
         planetlistarry_all.Add(moon)
         planetlistarry_all.Add(mercury)
@@ -236,7 +228,6 @@ Public Class native
             pl.rectangle = c.set_planet_EQ(pl.ID, mode, 0)
         Next
 
-        Dim intphouse As New Planet
         ' Ketu sits opposite Rahu, so a Rahu at 350 puts Ketu at 170.
         ketu.Longitude = (rahu.Longitude + 180) Mod 360
         ketu.Speed = rahu.Speed
@@ -259,9 +250,9 @@ Public Class native
         setting.Add("Minute", Date.Now.Minute)
         setting.Add("Second", Date.Now.Second)
         setting.Add("name", "prasna")
-        Dim statement As String
-        statement = setting("colors")
-        Dim [set] = cv.getTemplate(statement)
+        Dim templateName As String
+        templateName = setting("colors")
+        Dim [set] = cv.getTemplate(templateName)
 
         ' CByte throws if a template value lies outside 0–255. The three-argument FromArgb gives
         ' full opacity.
@@ -293,9 +284,9 @@ Public Class native
     Private Sub setColorSetting()
         Dim cv As New cls_ivariables
         cv.TashtarPath = TashtarPath
-        Dim statement As String
-        statement = setting("colors")
-        Dim [set] = cv.getTemplate(statement)
+        Dim templateName As String
+        templateName = setting("colors")
+        Dim [set] = cv.getTemplate(templateName)
 
         Colorsetting.Dcolor1 = Color.FromArgb(CByte([set]("DR")), CByte([set]("DG")), CByte([set]("DB")))
         Colorsetting.Mcolor1 = Color.FromArgb(CByte([set]("MR")), CByte([set]("MG")), CByte([set]("MB")))
