@@ -10,7 +10,6 @@ Public Class Mmdl
     ''' the loop bound stays valid. Nothing matches Case "" and is returned unchanged.
     ''' </summary>
     Public Shared Function FixString(ByVal InStr As String) As String
-        Dim TempChar As Integer
         Dim i As Integer
         Dim TempStr As String
 
@@ -22,8 +21,6 @@ Public Class Mmdl
             Case Else
 
                 For i = 0 To TempStr.Length - 1
-                    TempChar = AscW(TempStr.Substring(i, 1))
-
                     If AscW(TempStr.Substring(i, 1)) = 1603 Then
 
                         If i + 1 > TempStr.Length Then

@@ -29,7 +29,7 @@ Public Class myPD
         '____________________get Persian Calendar___________________________
         Dim j, year2 As Integer
         Dim myDate As DateTime
-        Dim myKb As New System.Globalization.PersianCalendar
+        Dim persianCalendar As New System.Globalization.PersianCalendar
         year2 = Gyear
         ' PersianCalendar rejects dates before its start in 622, so early years are raised by 660
         ' (twenty 33-year steps), then by 33 until the leap status matches and February 29 still
@@ -41,16 +41,14 @@ Public Class myPD
             year2 = year2 + 33
         End While
         myDate = New DateTime(year2, Gmonth, Gday)
-        j = myKb.GetYear(myDate) - year2
+        j = persianCalendar.GetYear(myDate) - year2
         Me.year = Gyear - System.Math.Abs(j)
         If Me.year <= 0 Then
             Me.year = Me.year - 1
         End If
-        Me.month = myKb.GetMonth(myDate)
-        Me.day = myKb.GetDayOfMonth(myDate)
+        Me.month = persianCalendar.GetMonth(myDate)
+        Me.day = persianCalendar.GetDayOfMonth(myDate)
         '____________________end Persian Calendar___________________________
-
-        Dim mackh() As String = {"", "فروردین", "اردیبهشت", "خرداد", "تیر", "مرداد", "شهریور", "مهر", "آبان", "آذر", "دی", "بهمن", "اسفند"}
 
 
         Hour = Ghour
