@@ -1,13 +1,10 @@
 Imports System.Drawing.Drawing2D
-Imports System.Drawing.Text
-Imports System.Drawing.Printing
 
 ''' <summary>
 ''' Renders a birth chart onto a caller-supplied Graphics in the square southern layout or the
 ''' diamond northern layout, and builds the text that goes into each house.
 ''' </summary>
 Public Class draw
-    Private houses As Object(,)
     ''' <summary>
     ''' Appends content to house i of a two-column table. Column 0 holds the text and column 1 a
     ''' toggle (1 or 2) that picks the next separator. Houses 1, 2, 4, 6, 7, 8, 10 and 12 pack two
@@ -61,30 +58,29 @@ Public Class draw
     Public Sub South_chart(ByRef gr As Graphics, ByVal width As Short, ByVal height As Short, ByVal Chart As native, ByVal Ascendant As Short, ByVal isBig As Boolean, ByVal showDegree As Boolean, ByVal ChartSummeryList As ArrayList)
         gr.FillRectangle(Brushes.WhiteSmoke, 0, 0, width - 1, height - 1)
 
-        ' The names are swapped. h and the w-based values follow the width, while w and the
+        ' w and the w-based values follow the width, while h and the
         ' h-based values follow the height. For 400 x 320: w3=100, w2=200, w1=300, h3=80, h2=160,
         ' h1=240.
-        Dim h As Short = width
-        Dim w As Short = height
+        Dim w As Short = width
+        Dim h As Short = height
 
-        Dim h1 As Integer = (w * 3 / 4)
-        Dim h2 As Integer = w / 2
-        Dim h3 As Integer = w / 4
+        Dim h1 As Integer = (h * 3 / 4)
+        Dim h2 As Integer = h / 2
+        Dim h3 As Integer = h / 4
 
-        Dim w1 As Integer = (h * 3 / 4)
-        Dim w2 As Integer = h / 2
-        Dim w3 As Integer = h / 4
+        Dim w1 As Integer = (w * 3 / 4)
+        Dim w2 As Integer = w / 2
+        Dim w3 As Integer = w / 4
 
 
         Dim w_, h_ As Integer
 
         ' Half a cell, used to centre text in a cell: 50 and 40 for 400 x 320. The Double result
         ' is rounded to even when stored, so 37.5 becomes 38.
-        w_ = (h / 8)
-        h_ = (w / 8)
+        w_ = (w / 8)
+        h_ = (h / 8)
         Dim font As Integer = 8
         Dim f8 As Font = New Font("Tahoma", font)
-        Dim fb As Font = New Font("Tahoma", font, FontStyle.Bold)
         Dim format As New StringFormat
         format.Alignment = StringAlignment.Center
         format.LineAlignment = StringAlignment.Center
@@ -106,9 +102,7 @@ Public Class draw
         Dim Abrush As LinearGradientBrush = New LinearGradientBrush( _
             rec, Chart.Colorsetting.Acolor2, Chart.Colorsetting.Acolor1, LinearGradientMode.Vertical)
 
-        Dim drawWidth As Single = 1.0F
         Dim Fmode As FillMode = Drawing.Drawing2D.FillMode.Winding
-        Dim mysolidbrush As New SolidBrush(Color.Blue)
 
         gr.FillRectangle(Mbrush, 1, 1, w3, h3)
         gr.FillRectangle(Abrush, 1, h2, w3, h3)
@@ -143,16 +137,16 @@ Public Class draw
 
         ' Grid lines come after the fills so they cover the cell edges.
         gr.DrawRectangle(Pens.Black, 1, 1, width - 2, height - 2)
-        gr.DrawLine(Pens.Black, 1, h1, h, h1)
+        gr.DrawLine(Pens.Black, 1, h1, w, h1)
         ' The half-height lines stop at the outer columns and the middle vertical only crosses the
         ' top and bottom rows, which keeps the centre open.
         gr.DrawLine(Pens.Black, 1, h2, w3, h2)
-        gr.DrawLine(Pens.Black, w1, h2, h, h2)
-        gr.DrawLine(Pens.Black, 1, h3, h, h3)
-        gr.DrawLine(Pens.Black, w1, 1, w1, w)
-        gr.DrawLine(Pens.Black, w3, 1, w3, w)
+        gr.DrawLine(Pens.Black, w1, h2, w, h2)
+        gr.DrawLine(Pens.Black, 1, h3, w, h3)
+        gr.DrawLine(Pens.Black, w1, 1, w1, h)
+        gr.DrawLine(Pens.Black, w3, 1, w3, h)
         gr.DrawLine(Pens.Black, w2, 1, w2, h3)
-        gr.DrawLine(Pens.Black, w2, h1, w2, w)
+        gr.DrawLine(Pens.Black, w2, h1, w2, h)
 
         ' The marker is a short diagonal across the lower-left corner of the ascendant's cell,
         ' about one thirteenth of the chart in each direction.
@@ -166,10 +160,10 @@ Public Class draw
         If Ascendant = 3 Then gr.DrawLine(Pens.Black, w1 + tickW, h3, w1, h3 - tickH)
         If Ascendant = 4 Then gr.DrawLine(Pens.Black, w1 + tickW, h2, w1, h2 - tickH)
         If Ascendant = 5 Then gr.DrawLine(Pens.Black, w1 + tickW, h1, w1, h1 - tickH)
-        If Ascendant = 6 Then gr.DrawLine(Pens.Black, w1 + tickW, w, w1, w - tickH)
-        If Ascendant = 7 Then gr.DrawLine(Pens.Black, w2 + tickW, w, w2, w - tickH)
-        If Ascendant = 8 Then gr.DrawLine(Pens.Black, w3 + tickW, w, w3, w - tickH)
-        If Ascendant = 9 Then gr.DrawLine(Pens.Black, 1 + tickW, w, 1, w - tickH)
+        If Ascendant = 6 Then gr.DrawLine(Pens.Black, w1 + tickW, h, w1, h - tickH)
+        If Ascendant = 7 Then gr.DrawLine(Pens.Black, w2 + tickW, h, w2, h - tickH)
+        If Ascendant = 8 Then gr.DrawLine(Pens.Black, w3 + tickW, h, w3, h - tickH)
+        If Ascendant = 9 Then gr.DrawLine(Pens.Black, 1 + tickW, h, 1, h - tickH)
         If Ascendant = 10 Then gr.DrawLine(Pens.Black, 1 + tickW, h1, 1, h1 - tickH)
         If Ascendant = 11 Then gr.DrawLine(Pens.Black, 1 + tickW, h2, 1, h2 - tickH)
         If Ascendant = 12 Then gr.DrawLine(Pens.Black, 1 + tickW, h3, 1, h3 - tickH)
@@ -184,15 +178,15 @@ Public Class draw
         gr.DrawString("Ge", f, Brushes.Black, w1, h3, formatL)
         gr.DrawString("Cn", f, Brushes.Black, w1, h2, formatL)
         gr.DrawString("Le", f, Brushes.Black, w1, h1, formatL)
-        gr.DrawString("Vi", f, Brushes.Black, w1, w, formatL)
-        gr.DrawString("Li", f, Brushes.Black, w2, w, formatL)
-        gr.DrawString("Sc", f, Brushes.Black, w3, w, formatL)
-        gr.DrawString("Sg", f, Brushes.Black, 0, w, formatL)
+        gr.DrawString("Vi", f, Brushes.Black, w1, h, formatL)
+        gr.DrawString("Li", f, Brushes.Black, w2, h, formatL)
+        gr.DrawString("Sc", f, Brushes.Black, w3, h, formatL)
+        gr.DrawString("Sg", f, Brushes.Black, 0, h, formatL)
         gr.DrawString("Cp", f, Brushes.Black, 0, h1, formatL)
         gr.DrawString("Aq", f, Brushes.Black, 0, h2, formatL)
         gr.DrawString("Pi", f, Brushes.Black, 0, h3, formatL)
-        f8.Dispose() : fb.Dispose() : f.Dispose() : format.Dispose() : formatL.Dispose()
-        Dbrush.Dispose() : Mbrush.Dispose() : Kbrush.Dispose() : Abrush.Dispose() : mysolidbrush.Dispose()
+        f8.Dispose() : f.Dispose() : format.Dispose() : formatL.Dispose()
+        Dbrush.Dispose() : Mbrush.Dispose() : Kbrush.Dispose() : Abrush.Dispose()
     End Sub
     ''' <summary>
     ''' Planet names first, the sign on the line below.
@@ -215,12 +209,12 @@ Public Class draw
         'h 高度，w宽度
         Dim wi As Integer = 1
 
-        ' The names are swapped again: h1 is half the width (the x midpoint) and w1 is half the
+        ' w1 is half the width (the x midpoint) and h1 is half the
         ' height (the y midpoint).
-        Dim h1 As Integer = width / 2
-        Dim w1 As Integer = height / 2
-        Dim rec1 As Rectangle = New Rectangle(h1, h1, h1, h1)
-        Dim rec2 As Rectangle = New Rectangle(h1 * 3 / 2, h1 * 3 / 2, h1, h1)
+        Dim w1 As Integer = width / 2
+        Dim h1 As Integer = height / 2
+        Dim rec1 As Rectangle = New Rectangle(w1, w1, w1, w1)
+        Dim rec2 As Rectangle = New Rectangle(w1 * 3 / 2, w1 * 3 / 2, w1, w1)
 
         Dim Dbrush As LinearGradientBrush = New LinearGradientBrush( _
          rec1, Chart.Colorsetting.Dcolor2, Chart.Colorsetting.Dcolor1, LinearGradientMode.Vertical)
@@ -235,21 +229,20 @@ Public Class draw
         ' the centre; p5, p9, p2 and p15 are the quadrant centres, where the diagonals cross the
         ' midpoint lines.
         Dim p1 As PointF = New PointF(wi, wi)
-        Dim p4 As PointF = New PointF(wi, w1)
-        Dim p5 As PointF = New PointF(h1 / 2, w1 / 2)
+        Dim p4 As PointF = New PointF(wi, h1)
+        Dim p5 As PointF = New PointF(w1 / 2, h1 / 2)
 
-        Dim p6 As PointF = New PointF(h1, wi)
-        Dim p7 As PointF = New PointF(width - w1, wi)
-        Dim p8 As PointF = New PointF(h1, w1)
-        Dim p9 As PointF = New PointF(w * 3 / 4, w1 / 2)
+        Dim p6 As PointF = New PointF(w1, wi)
+        Dim p8 As PointF = New PointF(w1, h1)
+        Dim p9 As PointF = New PointF(w * 3 / 4, h1 / 2)
 
         Dim p10 As PointF = New PointF(w - 1, wi)
-        Dim p11 As PointF = New PointF(w, w1)
+        Dim p11 As PointF = New PointF(w, h1)
 
         Dim p2 As PointF = New PointF(w * 3 / 4, h * 3 / 4)
         Dim p3 As PointF = New PointF(w, h)
-        Dim p14 As PointF = New PointF(h1, h)
-        Dim p15 As PointF = New PointF(h1 / 2, h * 3 / 4)
+        Dim p14 As PointF = New PointF(w1, h)
+        Dim p15 As PointF = New PointF(w1 / 2, h * 3 / 4)
         Dim p16 As PointF = New PointF(wi, h)
 
         ' The triangles are the eight corner houses; the four-point lists are the kite-shaped
@@ -269,9 +262,7 @@ Public Class draw
 
 
         '设置多边形的填充模式，是替代模式(Alternate)还是缠绕模式(Winding)
-        Dim drawWidth As Single = 1.0F
         Dim Fmode As FillMode = Drawing.Drawing2D.FillMode.Winding
-        Dim mysolidbrush As New SolidBrush(Color.Blue)
 
         '合理布置Brush（Mbrush,Abrush,Dbrush,Kbrush）的顺序,以确保中心的交接地方严丝无缝。我一般这样排顺序：
         '(1).把中央对角线（两条），画到了最后；
@@ -302,11 +293,11 @@ Public Class draw
         ' The two full diagonals and the four lines joining the edge midpoints form the inner
         ' diamond and split the corners into triangles.
         gr.DrawLine(Pens.Black, width - 1, 0, 0, height - 1)
-        gr.DrawLine(Pens.Black, width - 1, w1, h1, height - 1)
+        gr.DrawLine(Pens.Black, width - 1, h1, w1, height - 1)
 
-        gr.DrawLine(Pens.Black, h1, 0, width - 1, w1)
-        gr.DrawLine(Pens.Black, 0, w1, h1, height - 1)
-        gr.DrawLine(Pens.Black, h1, 0, 0, w1)
+        gr.DrawLine(Pens.Black, w1, 0, width - 1, h1)
+        gr.DrawLine(Pens.Black, 0, h1, w1, height - 1)
+        gr.DrawLine(Pens.Black, w1, 0, 0, h1)
         '填文字
 
         Dim format As New StringFormat
@@ -326,22 +317,22 @@ Public Class draw
         Dim fb As Font = New Font("Tahoma", font, FontStyle.Bold)
 
         Dim ascen As Short = Ascendant
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(2 - 1)), f8, Brushes.Black, h1, w1 / 2, format)
-        ' w1/5 places corner-house text one tenth of the height from the top or bottom edge.
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(3 - 1)), f8, Brushes.Black, h1 / 2, w1 / 5, format)
-        ' Left-aligned text starts a small inset from the left edge: h1/42 is 5 px for a 420-wide
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(2 - 1)), f8, Brushes.Black, w1, h1 / 2, format)
+        ' h1/5 places corner-house text one tenth of the height from the top or bottom edge.
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(3 - 1)), f8, Brushes.Black, w1 / 2, h1 / 5, format)
+        ' Left-aligned text starts a small inset from the left edge: w1/42 is 5 px for a 420-wide
         ' chart. The right-side houses mirror this with Far alignment.
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(4 - 1)), f8, Brushes.Black, h1 / 42, h / 4, formatL)
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(5 - 1)), f8, Brushes.Black, h1 / 2, w1, format)
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(6 - 1)), f8, Brushes.Black, h1 / 42, h * 3 / 4, formatL)
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(7 - 1)), f8, Brushes.Black, h1 / 2, h - w1 / 5, format)
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(8 - 1)), f8, Brushes.Black, h1, h * 3 / 4, format)
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(4 - 1)), f8, Brushes.Black, w1 / 42, h / 4, formatL)
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(5 - 1)), f8, Brushes.Black, w1 / 2, h1, format)
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(6 - 1)), f8, Brushes.Black, w1 / 42, h * 3 / 4, formatL)
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(7 - 1)), f8, Brushes.Black, w1 / 2, h - h1 / 5, format)
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(8 - 1)), f8, Brushes.Black, w1, h * 3 / 4, format)
 
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(9 - 1)), f8, Brushes.Black, w - h1 / 2, h - w1 / 5, format)
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(10 - 1)), f8, Brushes.Black, w - h1 / 42, h * 3 / 4, formatR)
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(11 - 1)), f8, Brushes.Black, w * 3 / 4, w1, format)
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(12 - 1)), f8, Brushes.Black, w - h1 / 42, h / 4, formatR)
-        gr.DrawString(drawNorthChart(ChartSummeryList.Item(13 - 1)), f8, Brushes.Black, w - h1 / 2, w1 / 5, format)
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(9 - 1)), f8, Brushes.Black, w - w1 / 2, h - h1 / 5, format)
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(10 - 1)), f8, Brushes.Black, w - w1 / 42, h * 3 / 4, formatR)
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(11 - 1)), f8, Brushes.Black, w * 3 / 4, h1, format)
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(12 - 1)), f8, Brushes.Black, w - w1 / 42, h / 4, formatR)
+        gr.DrawString(drawNorthChart(ChartSummeryList.Item(13 - 1)), f8, Brushes.Black, w - w1 / 2, h1 / 5, format)
 
         ' The ascendant and sign labels are offset 11 px from their anchor points.
         Dim shiftL As Integer = 11
@@ -349,20 +340,20 @@ Public Class draw
         Dim t As Tools = New Tools
         ' The ascendant number sits just above the chart centre, at the lower vertex of the top
         ' diamond.
-        gr.DrawString(ascen.ToString, fb, Brushes.Black, h1, w1 - shiftL, format)
-        gr.DrawString(t.setsign(ascen + 1).ToString, fb, Brushes.Black, h1 / 2, w1 / 2 - shiftL, format)
-        gr.DrawString(t.setsign(ascen + 2).ToString, fb, Brushes.Black, h1 / 2 - shiftL, w1 / 2, format)
-        gr.DrawString(t.setsign(ascen + 3).ToString, fb, Brushes.Black, h1 - shiftL, w1, format)
-        gr.DrawString(t.setsign(ascen + 4).ToString, fb, Brushes.Black, h1 / 2 - shiftL, h - w1 / 2, format)
-        gr.DrawString(t.setsign(ascen + 5).ToString, fb, Brushes.Black, h1 / 2, h - w1 / 2 + shiftL, format)
-        gr.DrawString(t.setsign(ascen + 6).ToString, fb, Brushes.Black, h1, w1 + shiftL, format)
-        gr.DrawString(t.setsign(ascen + 7).ToString, fb, Brushes.Black, w - h1 / 2, h * 3 / 4 + shiftL, format)
-        gr.DrawString(t.setsign(ascen + 8).ToString, fb, Brushes.Black, w - h1 / 2 + shiftL, h * 3 / 4, format)
-        gr.DrawString(t.setsign(ascen + 9).ToString, fb, Brushes.Black, h1 + shiftL, w1, format)
-        gr.DrawString(t.setsign(ascen + 10).ToString, fb, Brushes.Black, w - h1 / 2 + shiftL, w1 / 2, format)
-        gr.DrawString(t.setsign(ascen + 11).ToString, fb, Brushes.Black, w - h1 / 2, w1 / 2 - shiftL, format)
+        gr.DrawString(ascen.ToString, fb, Brushes.Black, w1, h1 - shiftL, format)
+        gr.DrawString(t.setsign(ascen + 1).ToString, fb, Brushes.Black, w1 / 2, h1 / 2 - shiftL, format)
+        gr.DrawString(t.setsign(ascen + 2).ToString, fb, Brushes.Black, w1 / 2 - shiftL, h1 / 2, format)
+        gr.DrawString(t.setsign(ascen + 3).ToString, fb, Brushes.Black, w1 - shiftL, h1, format)
+        gr.DrawString(t.setsign(ascen + 4).ToString, fb, Brushes.Black, w1 / 2 - shiftL, h - h1 / 2, format)
+        gr.DrawString(t.setsign(ascen + 5).ToString, fb, Brushes.Black, w1 / 2, h - h1 / 2 + shiftL, format)
+        gr.DrawString(t.setsign(ascen + 6).ToString, fb, Brushes.Black, w1, h1 + shiftL, format)
+        gr.DrawString(t.setsign(ascen + 7).ToString, fb, Brushes.Black, w - w1 / 2, h * 3 / 4 + shiftL, format)
+        gr.DrawString(t.setsign(ascen + 8).ToString, fb, Brushes.Black, w - w1 / 2 + shiftL, h * 3 / 4, format)
+        gr.DrawString(t.setsign(ascen + 9).ToString, fb, Brushes.Black, w1 + shiftL, h1, format)
+        gr.DrawString(t.setsign(ascen + 10).ToString, fb, Brushes.Black, w - w1 / 2 + shiftL, h1 / 2, format)
+        gr.DrawString(t.setsign(ascen + 11).ToString, fb, Brushes.Black, w - w1 / 2, h1 / 2 - shiftL, format)
         f8.Dispose() : fb.Dispose() : format.Dispose() : formatR.Dispose() : formatL.Dispose()
-        Dbrush.Dispose() : Mbrush.Dispose() : Kbrush.Dispose() : Abrush.Dispose() : mysolidbrush.Dispose()
+        Dbrush.Dispose() : Mbrush.Dispose() : Kbrush.Dispose() : Abrush.Dispose()
     End Sub
     ''' <summary>
     ''' One entry per list position, as read by both chart methods.
